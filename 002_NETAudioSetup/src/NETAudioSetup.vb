@@ -282,6 +282,7 @@ Public Class NETAudioSetup
     End Sub
 
     Private Sub AboutHelp_Click(sender As Object, e As EventArgs) Handles AboutHelp.Click
+        Dim NETAudioAboutBox As New AboutBox
         NETAudioAboutBox.ShowDialog()
     End Sub
 
