@@ -3,7 +3,7 @@
 ' under the Tasks folder in the program's folder, at the task's path, as Windows keeps its tasks.
 Imports System.IO
 
-Namespace Global.Microsoft.Win32.TaskScheduler
+Namespace Microsoft.Win32.TaskScheduler
 
     Public Enum TaskRunLevel
         LUA
@@ -12,17 +12,12 @@ Namespace Global.Microsoft.Win32.TaskScheduler
 
     Public Enum TaskLogonType
         None
-        Password
-        S4U
-        InteractiveToken
         Group
     End Enum
 
     Public Enum TaskInstancesPolicy
-        Parallel
-        Queue
         IgnoreNew
-        StopExisting
+        Parallel
     End Enum
 
     Public Class RegistrationInfo
@@ -37,23 +32,19 @@ Namespace Global.Microsoft.Win32.TaskScheduler
     End Class
 
     Public Class TaskSettings
-        Public Property DisallowStartIfOnBatteries As Boolean = True
-        Public Property StopIfGoingOnBatteries As Boolean = True
-        Public Property MultipleInstances As TaskInstancesPolicy = TaskInstancesPolicy.IgnoreNew
-        Public Property AllowDemandStart As Boolean = True
+        Public Property DisallowStartIfOnBatteries As Boolean
+        Public Property StopIfGoingOnBatteries As Boolean
+        Public Property MultipleInstances As TaskInstancesPolicy
+        Public Property AllowDemandStart As Boolean
         Public Property StartWhenAvailable As Boolean
-        Public Property ExecutionTimeLimit As TimeSpan = TimeSpan.FromDays(3)
+        Public Property ExecutionTimeLimit As TimeSpan
     End Class
 
     Public Class ExecAction
         Public Property Path As String
-        Public Property Arguments As String
-        Public Property WorkingDirectory As String
 
         Public Sub New(ByVal path As String, ByVal arguments As String, ByVal workingDirectory As String)
             Me.Path = path
-            Me.Arguments = arguments
-            Me.WorkingDirectory = workingDirectory
         End Sub
     End Class
 

@@ -2,11 +2,6 @@
 ''' NETAudioSetup.exe beside the tests, its dialogs answered with keys through xdotool.</summary>
 Public Class RunTests
 
-    Private Shared Function RunSetup() As Process
-        Application.DoEvents() ' sends this host's closed windows away, so that a search finds only the child's
-        Return Process.Start(New ProcessStartInfo("mono", """" & Here & "NETAudioSetup.exe""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-    End Function
-
     Private Shared Function Xdotool(command As String) As Integer
         Using run As Process = Process.Start(New ProcessStartInfo("xdotool", command) With {.UseShellExecute = False, .RedirectStandardError = True})
             run.StandardError.ReadToEnd()
@@ -29,14 +24,14 @@ Public Class RunTests
         Threading.Thread.Sleep(300)
     End Sub
 
-    ''' <summary>Starts the setup, cancels the registration, presses OK and answers the question with its
-    ''' first button, OK or Yes; the setup must end.</summary>
-    Private Shared Function OKThenFirstButton() As Process
-        Dim setup As Process = RunSetup()
+    ''' <summary>Starts the setup, answers its windows in turn ("title=keys"), and waits for it to end.</summary>
+    Private Shared Function RunToTheEnd(ParamArray answers As String()) As Process
+        Application.DoEvents() ' sends this host's closed windows away, so that a search finds only the child's
+        Dim setup As Process = Process.Start(New ProcessStartInfo("mono", """" & Here & "NETAudioSetup.exe""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
-            Press("NETAudio Registration", "Escape")
-            Press("NETAudio Setup", "alt+o")
-            Press("NETAudio Settings", "Return")
+            For Each answer As String In answers
+                Press(answer.Split("="c)(0), answer.Split("="c)(1))
+            Next
             Assert.True(setup.WaitForExit(20000), "the setup did not end")
         Finally
             If Not setup.HasExited Then setup.Kill()
@@ -44,17 +39,20 @@ Public Class RunTests
         Return setup
     End Function
 
+    ''' <summary>Cancel the registration, press OK, answer the question with its first button (OK or Yes).</summary>
+    Private ReadOnly OKThenFirstButton As String() = {"NETAudio Registration=Escape", "NETAudio Setup=alt+o", "NETAudio Settings=Return"}
+
     <Fact>
     Public Sub Job11_OnTheFirstRunOKStartsNETAudioBesideTheSetupAndEndsIt()
         Install()
-        OKThenFirstButton().Dispose()
+        RunToTheEnd(OKThenFirstButton).Dispose()
         Press("About", "Escape")
     End Sub
 
     <Fact>
     Public Sub OnALaterRunOKThenYesLogsOff()
         Install("FirstRun=False")
-        Using setup As Process = OKThenFirstButton()
+        Using setup As Process = RunToTheEnd(OKThenFirstButton)
             Assert.Contains("ExitWindowsEx(0, 4)", setup.StandardOutput.ReadToEnd())
         End Using
     End Sub
@@ -63,14 +61,7 @@ Public Class RunTests
     Public Sub WithNoSpeakerOutputsTheSetupSaysSoAndEnds()
         Install()
         Devices("Microphone|enabled", "Line Out|loopback")
-        Using setup As Process = RunSetup()
-            Try
-                Press("NETAudio Setup", "Return")
-                Assert.True(setup.WaitForExit(20000), "the setup did not end")
-            Finally
-                If Not setup.HasExited Then setup.Kill()
-            End Try
-        End Using
+        RunToTheEnd("NETAudio Setup=Return").Dispose()
     End Sub
 
 End Class
