@@ -70,9 +70,7 @@ Public Class SetupTests
     Public Sub Job03_TheFirstRunRegistersTheStartUpTaskWritesTheDefaultsAndAsksToStart()
         Install()
         Setup = StartSetup({"Cancel"})
-        For Each entry As String In {"FirstRun=False", "AutoStart=True", "AutoPort=True", "AutoPortNo=5384", "AutoName=True", "AutoNameText=" & ComputerName, "SpeakerDevicePosn=0", "SpeakerDeviceNo=0", "AudioEncoding=AAC"}
-            Assert.Equal(entry, entry.Split("="c)(0) & "=" & Reg(entry.Split("="c)(0)))
-        Next
+        AssertSaved({"FirstRun=False", "AutoStart=True", "AutoPort=True", "AutoPortNo=5384", "AutoName=True", "AutoNameText=" & ComputerName, "SpeakerDevicePosn=0", "SpeakerDeviceNo=0", "AudioEncoding=AAC"})
         Dim task As String() = File.ReadAllLines(TaskFile)
         For Each line As String In {"Path=\DradeLia\NETAudio Start-up", "Action=" & Path.Combine(Here, "NETAudio.exe"), "GroupId=Users", "LogonType=Group", "LogonTrigger.Delay=00:00:22", "RunLevel=Highest"}
             Assert.Contains(line, task)
@@ -182,9 +180,7 @@ Public Class SetupTests
         Install("FirstRun=False", "AutoStart=True", "AutoPort=False", "AutoPortNo=6100", "AutoName=False", "AutoNameText=studio", "SpeakerDevicePosn=1", "AudioEncoding=OGG")
         Setup = StartSetup({"Cancel"})
         Ctl(Of Button)(Setup, "DefaultButton").PerformClick()
-        For Each entry As String In {"SpeakerDevicePosn=0", "SpeakerDeviceNo=0", "AutoPort=True", "AutoPortNo=5384", "AutoName=True", "AutoNameText=" & ComputerName, "AudioEncoding=AAC"}
-            Assert.Equal(entry, entry.Split("="c)(0) & "=" & Reg(entry.Split("="c)(0)))
-        Next
+        AssertSaved({"SpeakerDevicePosn=0", "SpeakerDeviceNo=0", "AutoPort=True", "AutoPortNo=5384", "AutoName=True", "AutoNameText=" & ComputerName, "AudioEncoding=AAC"})
         Assert.Equal({0, 5384}, {Speakers().SelectedIndex, CInt(Box("AutoPortText").Text)})
         Assert.True(Check("AutoPort").Checked And Check("AutoName").Checked And Ctl(Of RadioButton)(Setup, "EncodingAAC").Checked)
     End Sub

@@ -46,6 +46,13 @@ Module Ui
         Return Registry.LocalMachine.OpenSubKey(SW_KEY).GetValue(entry, "").ToString()
     End Function
 
+    ''' <summary>Each "Entry=Value" pair stands in the settings key.</summary>
+    Sub AssertSaved(entries As String())
+        For Each entry As String In entries
+            Assert.Equal(entry, entry.Split("="c)(0) & "=" & Reg(entry.Split("="c)(0)))
+        Next
+    End Sub
+
     ''' <summary>Starts the setup as My.Application does: its splash screen Start shows, then the main
     ''' form NETAudioSetup loads with each dialog answered in turn (their texts land in Shown); the
     ''' splash closes after.</summary>
