@@ -25,6 +25,11 @@ Public Class AboutTests
             Ctl(Of Button)(about, "OKButton").PerformClick()
             Assert.False(about.Visible)
         End Using
+        Registry.LocalMachine.DeleteSubKeyTree(SW_KEY, False)
+        Using fresh As New AboutBox
+            fresh.Show()
+            Assert.Equal("About", fresh.Text)
+        End Using
     End Sub
 
     <Fact>

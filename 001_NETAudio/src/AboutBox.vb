@@ -30,8 +30,8 @@ Public NotInheritable Class AboutBox
         AudioEncoding = CStr(myReg.GetValue("LM", SW_KEY, "AudioEncoding"))
         IP_Address = GetIP4Address().ToString
         ' The displayed port is the stored AutoPortNo plus one, so a stored "8000" shows and
-        ' copies port 8001, and a missing entry ("0") gives 1.
-        AutoPortNo = (Convert.ToInt32(myReg.GetValue("LM", SW_KEY, "AutoPortNo")) + 1).ToString
+        ' copies port 8001, and a missing entry ("0"), an empty one or a missing key ("") gives 1.
+        AutoPortNo = (CInt(Val(myReg.GetValue("LM", SW_KEY, "AutoPortNo"))) + 1).ToString
         Speakers = CStr(myReg.GetValue("LM", SW_KEY, "Speakers"))
 
         ' Load must end with the title exactly "About", or the first logo click would take the
@@ -160,13 +160,15 @@ Public Class CRegistry
                 Case LM : myKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(SubKey)
                 Case UR : myKey = Microsoft.Win32.Registry.Users.OpenSubKey(SubKey)
                 Case CC : myKey = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(SubKey)
-                Case CR : myKey = Microsoft.Win32.Registry.Users.OpenSubKey(SubKey)
+                Case CR : myKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(SubKey)
 
             End Select
 
             ' A missing entry yields the default 0, so the caller gets "0"; a missing subkey or
             ' unknown Key leaves myKey Nothing, the call throws, and the Catch returns "".
-            Return myKey.GetValue(Entry, 0).ToString
+            Dim Value As String = myKey.GetValue(Entry, 0).ToString
+            myKey.Close()
+            Return Value
 
         Catch ex As Exception
 
@@ -198,9 +200,10 @@ Public Class CRegistry
                 Case LM : myKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(SubKey)
                 Case UR : myKey = Microsoft.Win32.Registry.Users.CreateSubKey(SubKey)
                 Case CC : myKey = Microsoft.Win32.Registry.CurrentConfig.CreateSubKey(SubKey)
-                Case CR : myKey = Microsoft.Win32.Registry.Users.CreateSubKey(SubKey)
+                Case CR : myKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey(SubKey)
 
             End Select
+            If myKey IsNot Nothing Then myKey.Close()
 
             Return True
 
@@ -241,7 +244,7 @@ Public Class CRegistry
                 Case LM : myKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(SubKey, True)
                 Case UR : myKey = Microsoft.Win32.Registry.Users.OpenSubKey(SubKey, True)
                 Case CC : myKey = Microsoft.Win32.Registry.CurrentConfig.OpenSubKey(SubKey, True)
-                Case CR : myKey = Microsoft.Win32.Registry.Users.OpenSubKey(SubKey, True)
+                Case CR : myKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(SubKey, True)
 
             End Select
             myKey.SetValue(Item, Value)
@@ -249,6 +252,7 @@ Public Class CRegistry
             Return True
 
         Catch ex As Exception
+            If myKey IsNot Nothing Then myKey.Close()
             Return False
 
         End Try
