@@ -95,11 +95,17 @@ Namespace Microsoft.Win32.TaskScheduler
     End Class
 
     Public Class TaskService
+        Implements IDisposable
+
         Public ReadOnly Property RootFolder As New TaskFolder
 
         Public Function NewTask() As TaskDefinition
             Return New TaskDefinition
         End Function
+
+        ' The real service holds a connection to the Task Scheduler; this one holds nothing to release.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
 End Namespace

@@ -96,6 +96,14 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub ASavedOutputThatIsGoneGivesWayToTheAnalogDefault()
+        Install("FirstRun=False", "SpeakerDevicePosn=2")
+        Setup = StartSetup({"Cancel"})
+        Assert.Equal(0, Speakers().SelectedIndex)
+        AssertSaved({"SpeakerDevicePosn=0", "SpeakerDeviceNo=0"})
+    End Sub
+
+    <Fact>
     Public Sub Job04_AnEnteredIDGoesToRegisterAndItsAnswerIsShown()
         Install()
         Setup = StartSetup({"OK:TX-1234", "OK"})

@@ -130,7 +130,7 @@ Public Class NETAudioSetup
             End If
         End If
         If AnalogDevicePosn <> 99 Then
-            If myReg.GetValue("LM", SW_KEY, "SpeakerDevicePosn") = "" Then
+            If myReg.GetValue("LM", SW_KEY, "SpeakerDevicePosn") = "" OrElse Convert.ToInt32(myReg.GetValue("LM", SW_KEY, "SpeakerDevicePosn")) >= SpeakersListBox.Items.Count Then
                 myReg.SetValue("LM", SW_KEY, "SpeakerDevicePosn", AnalogDevicePosn.ToString)
                 myReg.SetValue("LM", SW_KEY, "SpeakerDeviceNo", AnalogDeviceNo.ToString)
                 SpeakersListBox.SelectedIndex = AnalogDevicePosn
@@ -369,6 +369,7 @@ Public Class NETAudioSetup
 
 
         ts.RootFolder.RegisterTaskDefinition("\DradeLia\NETAudio Start-up", td)
+        ts.Dispose()
 
 
     End Sub
