@@ -11,7 +11,7 @@ Public NotInheritable Class AboutBox
     Public Shared IP_Address As String
     Public Shared AutoPortNo As String
     Public Shared Speakers As String
-    Private Sub AboutBox1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub AboutBox_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Set the title of the form.
         Dim ApplicationTitle As String
         If My.Application.Info.Title <> "" Then
@@ -91,14 +91,14 @@ Public NotInheritable Class AboutBox
         ' Returns the first IPv4 address of the local host, else the first IPv6 one, else Nothing;
         ' the result follows the order DNS returns the addresses in.
         Dim IP4Address As IPAddress = Nothing
-        Dim y As IPAddress
+        Dim address As IPAddress
         Dim ipv4 As String = String.Empty
-        For Each y In Dns.GetHostAddresses(Dns.GetHostName())
+        For Each address In Dns.GetHostAddresses(Dns.GetHostName())
 
-            If y.AddressFamily.ToString() = "InterNetwork" Then
+            If address.AddressFamily.ToString() = "InterNetwork" Then
 
-                ipv4 = y.ToString()
-                IP4Address = y
+                ipv4 = address.ToString()
+                IP4Address = address
                 Exit For
 
             End If
@@ -112,12 +112,12 @@ Public NotInheritable Class AboutBox
 
         '' If it`s not found, try IPV6
 
-        For Each y In Dns.GetHostAddresses(Dns.GetHostName())
+        For Each address In Dns.GetHostAddresses(Dns.GetHostName())
 
-            If y.AddressFamily.ToString() = "InterNetworkV6" Then
+            If address.AddressFamily.ToString() = "InterNetworkV6" Then
 
-                ipv4 = y.ToString()
-                IP4Address = y
+                ipv4 = address.ToString()
+                IP4Address = address
                 Exit For
 
             End If

@@ -41,7 +41,7 @@ Public Class NETAudioSetup
         Public Shared Function ExitWindowsEx(ByVal dwOptions As Integer, ByVal dwReserved As Integer) As Integer
     End Function
 
-    Private Sub NETAudioSetup_Activated(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub NETAudioSetup_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
     End Sub
 
@@ -220,7 +220,7 @@ Public Class NETAudioSetup
 
     End Sub
 
-    Private Sub NETAudioForm_Close(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
+    Private Sub NETAudioSetup_FormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
 
         Dim response As MsgBoxResult
 
@@ -339,7 +339,7 @@ Public Class NETAudioSetup
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles SettingsButton.Click
+    Private Sub SettingsButton_Click(sender As Object, e As EventArgs) Handles SettingsButton.Click
         Shell("control.exe mmsys.cpl", AppWinStyle.NormalFocus, False)
         OKButton.Focus()
     End Sub
