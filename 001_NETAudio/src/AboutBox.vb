@@ -116,7 +116,6 @@ Public NotInheritable Class AboutBox
 
             If address.AddressFamily.ToString() = "InterNetworkV6" Then
 
-                ipv4 = address.ToString()
                 IP4Address = address
                 Exit For
 

@@ -26,7 +26,7 @@ Public Class NETAudioSetup
 
     Public Shared startingUP As Boolean = True
     Public Shared clientLicence As String = ""
-    Public Shared CRLF As String = Chr(10) & Chr(13)
+    Public Shared CRLF As String = vbLf & vbCr
     <Flags()> Public Enum ExitWindows As UInteger
         LogOff = 0
         ShutDown = 1
@@ -49,7 +49,6 @@ Public Class NETAudioSetup
         Dim diWasapi As Un4seen.BassWasapi.BASS_WASAPI_DEVICEINFO
         Dim DeviceCount As Integer
         Dim i As Integer
-        Dim j As String
         Dim h As Integer
         Dim w As Integer
         Dim ScreenSize As Rectangle
@@ -74,7 +73,6 @@ Public Class NETAudioSetup
         diWasapi = New Un4seen.BassWasapi.BASS_WASAPI_DEVICEINFO
         DeviceCount = 0
         i = 0
-        j = 5384
         ' Enumerate the audio Out
         While Un4seen.BassWasapi.BassWasapi.BASS_WASAPI_GetDeviceInfo(DeviceCount, diWasapi) = True
             If diWasapi.IsEnabled And diWasapi.IsLoopback Then
@@ -268,7 +266,7 @@ Public Class NETAudioSetup
                                             Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "NETAudio.exe"))
                                             End
                                         End If
-                                        ExitWindowsEx(0, 4)
+                                        ExitWindowsEx(ExitWindows.LogOff, 4)
                                     End If
                                 End If
                             End If
@@ -328,7 +326,7 @@ Public Class NETAudioSetup
                                         Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "NETAudio.exe"))
                                         End
                                     End If
-                                    ExitWindowsEx(0, 4)
+                                    ExitWindowsEx(ExitWindows.LogOff, 4)
                                 End If
                             End If
                         End If
@@ -349,7 +347,7 @@ Public Class NETAudioSetup
         Dim ts As New TaskService()
 
         Dim td As TaskDefinition = ts.NewTask()
-        Dim Trigger_logon As New LogonTrigger()
+        Dim Trigger_logon As LogonTrigger
         td.RegistrationInfo.Description = "NETAudio Start-up"
         td.RegistrationInfo.Author = "DradeLia Pty Ltd"
         td.RegistrationInfo.Description = "Scheduler for NETAudio Start-up"
@@ -364,7 +362,6 @@ Public Class NETAudioSetup
         td.Settings.MultipleInstances = TaskInstancesPolicy.Parallel
         td.Settings.AllowDemandStart = True
         td.Settings.StartWhenAvailable = True
-        td.Settings.AllowDemandStart = True
         td.Settings.ExecutionTimeLimit = TimeSpan.FromDays(999)
 
 
